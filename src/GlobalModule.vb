@@ -33,6 +33,11 @@ Module GlobalModule
     Public Const Y_DATA_SIZE As Byte = 4
     Public Const UDP_BUFF_SIZE As Byte = 12
 
+    ''' <summary>
+    ''' UDP port of the module: FrmMain sends every frame to it, and the stand-in listens on it.
+    ''' </summary>
+    Public Const UDP_PORT As Integer = 9000
+
 
     ''' <summary>
     ''' 查表法;0->1->2->3->4->5->6->7
