@@ -1,19 +1,6 @@
 ' Jobs 6-11 through FrmMain, against the module stand-in at the program's UDP port.
 Public Class DeviceTests
-    Implements IDisposable
-    Private ReadOnly Form As New FrmMain()
-    Private ReadOnly Device As New ModuleStandIn.ModuleStandIn(UDP_PORT)
-
-    Public Sub New()
-        Device.Start()
-        Form.Show()
-        Form.ConModuleIp.IpChange(New Byte() {127, 0, 0, 1})
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Device.Close()
-        Form.Dispose()
-    End Sub
+    Inherits StandInFormTest
 
     Private Function StatusAfter(ByVal button As Button) As String
         button.PerformClick()

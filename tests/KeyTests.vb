@@ -1,19 +1,6 @@
 ' Jobs 2-5 and 12 through FrmMain, against the module stand-in at the program's UDP port.
 Public Class KeyTests
-    Implements IDisposable
-    Private ReadOnly Form As New FrmMain()
-    Private ReadOnly Device As New ModuleStandIn.ModuleStandIn(UDP_PORT)
-
-    Public Sub New()
-        Device.Start()
-        Form.Show()
-        Form.ConModuleIp.IpChange(New Byte() {127, 0, 0, 1})
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Device.Close()
-        Form.Dispose()
-    End Sub
+    Inherits StandInFormTest
 
     <Fact>
     Public Sub KeyLineEditShowsItsText()
