@@ -110,12 +110,16 @@ Public Class ConIp
    Private Sub TextChange(ByVal sender As Object, ByVal e As System.EventArgs)
       Dim txt As TextBox = sender
       ' Val reads only the leading number, so "" gives 0, "1a" gives 1 and "007" is rewritten as
-      ' "7".
+      ' "7". A rewrite puts the caret after the text, so the next typed digit follows it.
       Dim num As Integer = Val(txt.Text)
       If num < 0 Or num > 255 Then
          txt.Text = "0"
+         txt.SelectionStart = txt.Text.Length
       Else
-         txt.Text = num.ToString
+         If txt.Text <> num.ToString Then
+            txt.Text = num.ToString
+            txt.SelectionStart = txt.Text.Length
+         End If
          ' Only a three-digit value moves focus, and TbIP0 is the last box, so it has no next box.
          If txt.Text.Length = 3 Then
             If txt.Name = TbIP3.Name Then
