@@ -1,4 +1,5 @@
-' Jobs 6-11 through FrmMain, against the module stand-in at the program's UDP port.
+' The device jobs through FrmMain (net parameters, reset, MAC, config input, outputs and status),
+' against the module stand-in at the program's UDP port.
 Public Class DeviceTests
     Inherits StandInFormTest
 

@@ -1,4 +1,5 @@
-' Jobs 2-5 and 12 through FrmMain, against the module stand-in at the program's UDP port.
+' The key jobs through FrmMain (key line text, key config, scan time, log, no answer), against the
+' module stand-in at the program's UDP port.
 Public Class KeyTests
     Inherits StandInFormTest
 

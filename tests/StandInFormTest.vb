@@ -1,4 +1,4 @@
-' Shared by the job tests: FrmMain shown and pointed at the module stand-in on this machine.
+' Shared by the key and device tests: FrmMain shown and pointed at the module stand-in here.
 Public MustInherit Class StandInFormTest
     Implements IDisposable
     Protected ReadOnly Form As New FrmMain()

@@ -1,4 +1,5 @@
-' Job 1: the main window opens with the module address field and the sixteen key lines.
+' The start: the main window opens with the module address field and the sixteen key lines, and
+' its address boxes take what is typed.
 Public Class StartTests
     <Fact>
     Public Sub StartShowsSixteenKeyLines()
