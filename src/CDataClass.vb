@@ -52,7 +52,7 @@ Public Class EIoCardCommandClass
     Public Sub Command_SetBitOn(ByVal arr() As Byte)
         ' Payloads longer than four bytes are dropped silently and the frame is left as it was;
         ' shorter ones fill offsets 3 upward and leave the rest of the data area unchanged.
-        If arr.Length > 4 Then
+        If arr.Length > Y_DATA_SIZE Then
             Exit Sub
         End If
         SendByte(CommandOffset.Header) = FrameHeader
@@ -70,7 +70,7 @@ Public Class EIoCardCommandClass
     ''' <param name="arr">清除数组</param>
     ''' <remarks></remarks>
     Public Sub Command_SetBitOff(ByVal arr() As Byte)
-        If arr.Length > 4 Then Exit Sub
+        If arr.Length > Y_DATA_SIZE Then Exit Sub
         SendByte(CommandOffset.Header) = FrameHeader
         SendByte(CommandOffset.Command) = EIoCommandType.Command_SetBitOff
         For i As Byte = 0 To arr.Length - 1
@@ -84,7 +84,7 @@ Public Class EIoCardCommandClass
     ''' <param name="arr">取反数组</param>
     ''' <remarks></remarks>
     Public Sub Command_SetBitXor(ByVal arr() As Byte)
-        If arr.Length > 4 Then Exit Sub
+        If arr.Length > Y_DATA_SIZE Then Exit Sub
         SendByte(CommandOffset.Header) = FrameHeader
         SendByte(CommandOffset.Command) = EIoCommandType.Command_SetBitXor
         For i As Byte = 0 To arr.Length - 1
@@ -98,7 +98,7 @@ Public Class EIoCardCommandClass
     ''' <param name="arr">输出数组</param>
     ''' <remarks></remarks>
     Public Sub Command_SetBitOutput(ByVal arr() As Byte)
-        If arr.Length > 4 Then Exit Sub
+        If arr.Length > Y_DATA_SIZE Then Exit Sub
         SendByte(CommandOffset.Header) = FrameHeader
         SendByte(CommandOffset.Command) = EIoCommandType.Command_SetBitOutput
         For i As Byte = 0 To arr.Length - 1
@@ -113,7 +113,7 @@ Public Class EIoCardCommandClass
     ''' <param name="ticks"></param>
     ''' <remarks></remarks>
     Public Sub Command_SetDelayOff(ByVal arr() As Byte, ByVal ticks As UInt16)
-        If arr.Length > 4 Then Exit Sub
+        If arr.Length > Y_DATA_SIZE Then Exit Sub
         SendByte(CommandOffset.Header) = FrameHeader
         SendByte(CommandOffset.Command) = EIoCommandType.Command_DelayOff
         For i As Byte = 0 To arr.Length - 1
@@ -121,8 +121,8 @@ Public Class EIoCardCommandClass
         Next
         ' The tick count follows the four channel bytes, high byte at offset 7 and low byte at
         ' offset 8; for example 300 (0x012C) gives 0x01 then 0x2C.
-        SendByte(CommandOffset.DataBegin + 4) = (ticks >> 8) And &HFF
-        SendByte(CommandOffset.DataBegin + 5) = ticks And &HFF
+        SendByte(CommandOffset.DataBegin + Y_DATA_SIZE) = (ticks >> 8) And &HFF
+        SendByte(CommandOffset.DataBegin + Y_DATA_SIZE + 1) = ticks And &HFF
         SendByte(CommandOffset.CheckSum) = GetCheckSum(SendByte, CommandOffset.CheckSum - 1)
     End Sub
     ''' <summary>

@@ -16,7 +16,7 @@ Module GlobalModule
     Public Const FrameHeader As Byte = &H5A
 
     ''' <summary>
-    ''' Matches the six bytes MacToStr formats.
+    ''' The six bytes of a MAC address, as MacToStr formats them.
     ''' </summary>
     Public Const MAC_LENGTH As Byte = 6
 
@@ -136,8 +136,8 @@ Module GlobalModule
         Dim i As Byte
         ' Reads exactly the first six bytes, with a hyphen between them and none after the last: 1
         ' to 6 give 01-02-03-04-05-06.
-        For i = 0 To 5
-            If i = 5 Then
+        For i = 0 To MAC_LENGTH - 1
+            If i = MAC_LENGTH - 1 Then
                 str = str & CharToStr(arrTemp(i))
             Else
                 str = str & CharToStr(arrTemp(i)) & "-"

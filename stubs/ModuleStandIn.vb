@@ -110,7 +110,7 @@ Public Class ModuleStandIn
             Case EIoCommandType.Command_SetBitOutput
                 Return Nothing
             Case EIoCommandType.Command_DelayOff
-                Dim ticks As Integer = frame(CommandOffset.DataBegin + 4) * 256 + frame(CommandOffset.DataBegin + 5)
+                Dim ticks As Integer = frame(CommandOffset.DataBegin + Y_DATA_SIZE) * 256 + frame(CommandOffset.DataBegin + Y_DATA_SIZE + 1)
                 Dim mask(Y_DATA_SIZE - 1) As Byte
                 Array.Copy(frame, CommandOffset.DataBegin, mask, 0, Y_DATA_SIZE)
                 Dim timer As New Thread(Sub() DelayOff(mask, ticks))
