@@ -47,25 +47,24 @@ Public Class ConIp
       ' Centres the boxes vertically: with the designer heights 21 and 14, (21 - 14) / 2 - 1 =
       ' 2.5, which becomes 2 when converted to Integer.
       Dim pt As Point = New Point(2, (TbIPBox.Height - TbIP3.Height) / 2 - 1)
-      Dim IPA As IPAddress
       Dim Ip As String
-      Dim char1 As Short
+      Dim dotIndex As Short
       ' An unparsable string is replaced by the default address before it is split.
       Try
-         IPA = IPAddress.Parse(nIpString)
+         IPAddress.Parse(nIpString)
       Catch ex As Exception
          nIpString = "192.168.1.170"
       End Try
       Ip = nIpString
-      char1 = Ip.IndexOf(".")
-      TbIP3.Text = Ip.Substring(0, char1)
-      Ip = Ip.Remove(0, char1 + 1)
-      char1 = Ip.IndexOf(".")
-      TbIP2.Text = Ip.Substring(0, char1)
-      Ip = Ip.Remove(0, char1 + 1)
-      char1 = Ip.IndexOf(".")
-      TbIP1.Text = Ip.Substring(0, char1)
-      Ip = Ip.Remove(0, char1 + 1)
+      dotIndex = Ip.IndexOf(".")
+      TbIP3.Text = Ip.Substring(0, dotIndex)
+      Ip = Ip.Remove(0, dotIndex + 1)
+      dotIndex = Ip.IndexOf(".")
+      TbIP2.Text = Ip.Substring(0, dotIndex)
+      Ip = Ip.Remove(0, dotIndex + 1)
+      dotIndex = Ip.IndexOf(".")
+      TbIP1.Text = Ip.Substring(0, dotIndex)
+      Ip = Ip.Remove(0, dotIndex + 1)
       TbIP0.Text = Ip
       TbIP3.Location = pt
       ' Added to TbIPBox, so its location is relative to the outer box.

@@ -91,13 +91,13 @@ Public Class ConRemoteAct
         Else
             CbEnable.Checked = True
             ConDstIp.IpChange(arr)
-            ComSelY.SelectedIndex = CInt(arr(4)) '4py
-            ComSelAct.SelectedIndex = CInt(arr(5)) 'action
+            ComSelY.SelectedIndex = arr(4) '4py
+            ComSelAct.SelectedIndex = arr(5) 'action
             ' Rebuilds the delay high byte first: bytes 1 and 44 give 256 + 44 = 300.
-            Dim n6 As UInt16 = CInt(arr(6))
-            n6 = n6 << 8
-            n6 += arr(7)
-            TBDelayTicks.Text = n6.ToString
+            Dim nConfigTicks As UInt16 = arr(6)
+            nConfigTicks = nConfigTicks << 8
+            nConfigTicks += arr(7)
+            TBDelayTicks.Text = nConfigTicks.ToString
         End If
         CbEnable_CheckedChanged(Nothing, Nothing)
         TBDelayTicks_TextChanged(Nothing, Nothing)
@@ -105,7 +105,7 @@ Public Class ConRemoteAct
     Private Sub ConRemoteAct_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ComSelY.SelectedIndex = 0
         ' X_Changed is 2, so the default action is the third list item.
-        ComSelAct.SelectedIndex = CInt(XActionType.X_Changed)
+        ComSelAct.SelectedIndex = XActionType.X_Changed
         LbName.Text = nStrName
         ' Address edits go through the same refresh handler, so they also rebuild strMsg and raise
         ' DataChange.
